@@ -309,9 +309,11 @@ Public Class MDIform
 
                 ' After the other instrument has been selected, GSPisOK is False. The link is then
                 ' reopened on the port saved for the analyser before the value is sent.
+                IDName = "AE-366B"
                 RF.PortName = GSPCOM
                 If RF.connect Then
                     GSPisOK = True
+                    GRFisOK = False
                     SendCenter()
                 Else
                     MsgBox("Connected Error!")
@@ -326,9 +328,11 @@ Public Class MDIform
                 SendStart()
             Else
 
+                IDName = "AE-366B"
                 RF.PortName = GSPCOM
                 If RF.connect Then
                     GSPisOK = True
+                    GRFisOK = False
                     SendStart()
                 Else
                     MsgBox("Connected Error!")
@@ -343,9 +347,11 @@ Public Class MDIform
                 SendStop()
             Else
 
+                IDName = "AE-366B"
                 RF.PortName = GSPCOM
                 If RF.connect Then
                     GSPisOK = True
+                    GRFisOK = False
                     SendStop()
                 Else
                     MsgBox("Connected Error!")
@@ -360,9 +366,11 @@ Public Class MDIform
                 SendSpan()
             Else
 
+                IDName = "AE-366B"
                 RF.PortName = GSPCOM
                 If RF.connect Then
                     GSPisOK = True
+                    GRFisOK = False
                     SendSpan()
                 Else
                     MsgBox("Connected Error!")
@@ -377,9 +385,11 @@ Public Class MDIform
                 SendRef()
             Else
 
+                IDName = "AE-366B"
                 RF.PortName = GSPCOM
                 If RF.connect Then
                     GSPisOK = True
+                    GRFisOK = False
                     SendRef()
                 Else
                     MsgBox("Connected Error!")
@@ -394,9 +404,11 @@ Public Class MDIform
                 SendDbm()
             Else
 
+                IDName = "AE-366B"
                 RF.PortName = GSPCOM
                 If RF.connect Then
                     GSPisOK = True
+                    GRFisOK = False
                     SendDbm()
                 Else
                     MsgBox("Connected Error!")
@@ -415,9 +427,11 @@ Public Class MDIform
                 SendScale()
             Else
 
+                IDName = "AE-366B"
                 RF.PortName = GSPCOM
                 If RF.connect Then
                     GSPisOK = True
+                    GRFisOK = False
                     SendScale()
                 Else
                     MsgBox("Connected Error!")
@@ -475,9 +489,11 @@ Public Class MDIform
                 SendBw()
             Else
 
+                IDName = "AE-366B"
                 RF.PortName = GSPCOM
                 If RF.connect Then
                     GSPisOK = True
+                    GRFisOK = False
                     SendBw()
                 Else
                     MsgBox("Connected Error!")
@@ -498,9 +514,11 @@ Public Class MDIform
                     SendBwMode()
                 Else
 
+                    IDName = "AE-366B"
                     RF.PortName = GSPCOM
                     If RF.connect Then
                         GSPisOK = True
+                        GRFisOK = False
                         SendBwMode()
                         SendBwMode()
                     Else
@@ -520,9 +538,11 @@ Public Class MDIform
                 SendBw()
             Else
 
+                IDName = "AE-366B"
                 RF.PortName = GSPCOM
                 If RF.connect Then
                     GSPisOK = True
+                    GRFisOK = False
                     SendBw()
                 Else
                     MsgBox("Connected Error!")
@@ -540,9 +560,11 @@ Public Class MDIform
             Else
                 ' After the analyser has been selected, GRFisOK is False. The link is then
                 ' reopened on the generator's saved port before sending.
+                IDName = "EC"
                 RF.PortName = GRFCOM
                 If RF.connect Then
                     GRFisOK = True
+                    GSPisOK = False
                     RF.SendCMD("AF:" & Convert.ToDouble(afNum.Value) * 1000000)
                 Else
                     MsgBox("Connected Error!")
@@ -562,9 +584,11 @@ Public Class MDIform
                 ' for Square.
                 RF.SendCMD("Wave:" & GrfWaveformCB.SelectedIndex)
             Else
+                IDName = "EC"
                 RF.PortName = GRFCOM
                 If RF.connect Then
                     GRFisOK = True
+                    GSPisOK = False
                     RF.SendCMD("Wave:" & GrfWaveformCB.SelectedIndex)
                 Else
                     MsgBox("Connected Error!")
@@ -579,9 +603,11 @@ Public Class MDIform
             If GRFisOK Then
                 RF.SendCMD("rF:" & rfNum.Value)
             Else
+                IDName = "EC"
                 RF.PortName = GRFCOM
                 If RF.connect Then
                     GRFisOK = True
+                    GSPisOK = False
                     RF.SendCMD("rF:" & rfNum.Value)
 
                 Else
@@ -602,9 +628,11 @@ Public Class MDIform
                     RF.SendCMD("B1:1")
                 End If
             Else
+                IDName = "EC"
                 RF.PortName = GRFCOM
                 If RF.connect Then
                     GRFisOK = True
+                    GSPisOK = False
                     If tp1CheckBox.Checked = True Then
                         RF.SendCMD("B1:0")
                     Else
@@ -627,9 +655,11 @@ Public Class MDIform
                     RF.SendCMD("B2:1")
                 End If
             Else
+                IDName = "EC"
                 RF.PortName = GRFCOM
                 If RF.connect Then
                     GRFisOK = True
+                    GSPisOK = False
                     If tp2CheckBox.Checked = True Then
                         RF.SendCMD("B2:0")
                     Else
@@ -651,9 +681,11 @@ Public Class MDIform
                     RF.SendCMD("B3:1")
                 End If
             Else
+                IDName = "EC"
                 RF.PortName = GRFCOM
                 If RF.connect Then
                     GRFisOK = True
+                    GSPisOK = False
                     If tp3CheckBox.Checked = True Then
                         RF.SendCMD("B3:0")
                     Else
@@ -675,9 +707,11 @@ Public Class MDIform
                     RF.SendCMD("B4:1")
                 End If
             Else
+                IDName = "EC"
                 RF.PortName = GRFCOM
                 If RF.connect Then
                     GRFisOK = True
+                    GSPisOK = False
                     If tp4CheckBox.Checked = True Then
                         RF.SendCMD("B4:0")
                     Else
@@ -699,9 +733,11 @@ Public Class MDIform
                     RF.SendCMD("B5:1")
                 End If
             Else
+                IDName = "EC"
                 RF.PortName = GRFCOM
                 If RF.connect Then
                     GRFisOK = True
+                    GSPisOK = False
                     If tp5CheckBox.Checked = True Then
                         RF.SendCMD("B5:0")
                     Else
