@@ -20,32 +20,35 @@ Public Class ProgramRun
     Public Shared Function Start(ByVal steps As Action(Of ProgramRun)) As ProgramRun
         Dim run As New ProgramRun
         Dim failure As ExceptionDispatchInfo = Nothing
+        Dim ran As Boolean = False
         Dim thread As New Thread(
             Sub()
-                Dim watch As New Windows.Forms.Timer With {.Interval = 200}
-                AddHandler watch.Tick, AddressOf run.AnswerDialog
-                run.Form = Global.VELRAZO.My.MyProject.Forms.MDIform
-                AddHandler run.Form.Shown,
-                    Sub()
-                        Try
-                            steps(run)
-                        Catch ex As Exception
-                            failure = ExceptionDispatchInfo.Capture(ex)
-                        End Try
-                        If Not run.Form.IsDisposed Then run.Form.Close()
-                    End Sub
-                watch.Start()
                 Try
+                    Dim watch As New Windows.Forms.Timer With {.Interval = 200}
+                    AddHandler watch.Tick, AddressOf run.AnswerDialog
+                    run.Form = Global.VELRAZO.My.MyProject.Forms.MDIform
+                    AddHandler run.Form.Shown,
+                        Sub()
+                            ran = True
+                            Try
+                                steps(run)
+                            Catch ex As Exception
+                                failure = ExceptionDispatchInfo.Capture(ex)
+                            End Try
+                            If Not run.Form.IsDisposed Then run.Form.Close()
+                        End Sub
+                    watch.Start()
                     Call New Global.VELRAZO.My.MyApplication().Run(New String() {})
+                    watch.Stop()
                 Catch ex As Exception
                     failure = ExceptionDispatchInfo.Capture(ex)
                 End Try
-                watch.Stop()
             End Sub)
         thread.SetApartmentState(ApartmentState.STA)
         thread.Start()
         thread.Join()
         If failure IsNot Nothing Then failure.Throw()
+        Assert.True(ran, "The main form was never shown.")
         Return run
     End Function
 
