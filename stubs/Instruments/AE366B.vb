@@ -25,8 +25,8 @@ Public Class AE366B
         Dim centerKHz As Double = (startKHz + stopKHz) / 2
         Dim spanKHz As Double = stopKHz - startKHz
         ' Values are set in MHz ("meas:freq:st 880.000 mhz") and read back in kHz.
-        Dim value As Double = Val(Mid(command, InStrRev(command, " ") + 1))
-        Dim mhz As Double = Val(Mid(command, InStr(command, " ") + 1)) * 1000
+        Dim value As Double = Val(Mid(command, InStr(command, " ") + 1))
+        Dim kHz As Double = value * 1000
 
         Select Case command
             Case "*idn?" : Return "AE-366B,0001,V1.00"
@@ -45,13 +45,13 @@ Public Class AE366B
         End Select
 
         If command Like "meas:freq:st *" Then
-            SetStartStop(mhz, Math.Max(mhz, stopKHz))
+            SetStartStop(kHz, Math.Max(kHz, stopKHz))
         ElseIf command Like "meas:freq:stp *" Then
-            SetStartStop(Math.Min(mhz, startKHz), mhz)
+            SetStartStop(Math.Min(kHz, startKHz), kHz)
         ElseIf command Like "meas:freq:cen *" Then
-            SetStartStop(mhz - spanKHz / 2, mhz + spanKHz / 2)
+            SetStartStop(kHz - spanKHz / 2, kHz + spanKHz / 2)
         ElseIf command Like "meas:span *" Then
-            SetStartStop(centerKHz - mhz / 2, centerKHz + mhz / 2)
+            SetStartStop(centerKHz - kHz / 2, centerKHz + kHz / 2)
         ElseIf command Like "meas:refl *" Then
             refLevel = value
         ElseIf command Like "meas:refl:unit [1-3]" Then
