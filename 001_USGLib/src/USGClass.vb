@@ -456,7 +456,7 @@ Public Class USGClass
 
         ' Truncates to two decimals, e.g. 1234.567 becomes 1234.56, so the band choice matches R0
         ' and R1.
-        currentFreq = Fix(currentFreq * 100) / 100
+        currentFreq = Fix(CDec(currentFreq) * 100) / 100
 
         ' These thresholds halve from 2200 down to 68.75. They must stay in step with the factorA
         ' bands in ADF4351_R0.
@@ -506,7 +506,7 @@ Public Class USGClass
         Dim reg1_0_b15_8 As String = "11001110"
         Dim reg1_0_b1_0 As String = "00100001"
 
-        currentFreq = Fix(currentFreq * 100) / 100
+        currentFreq = Fix(CDec(currentFreq) * 100) / 100
 
         ' Picks the value by how many decimals the frequency needs (whole, tenths or hundredths),
         ' matching factorB 25, 250 and 2500 in ADF4351_R0.
@@ -542,7 +542,7 @@ Public Class USGClass
             Return "-1" + vbCr
         End If
 
-        currentFreq = Fix(currentFreq * 100) / 100
+        currentFreq = Fix(CDec(currentFreq) * 100) / 100
 
         ' factorA doubles each time the band halves, which keeps currentFreq*factorA within 2200
         ' to 4400.

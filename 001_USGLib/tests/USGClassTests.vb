@@ -43,12 +43,12 @@ Public Class USGClassTests
         Dim log As New InstrumentLog("usg")
         Assert.Equal("0", usg.OpenDevice(USGPort))
         Assert.Equal("0", usg.Initial())
-        For Each mhz As Double In {1000, 1000.5, 880.08}
+        For Each mhz As Double In {1000, 1000.5, 880.08, 1024.09}
             Assert.Equal("0", usg.SetFreq(mhz))
         Next
         Assert.Equal("-2", usg.SetFreq(1800.01))
         usg.CloseDevice()
-        Assert.Equal({"freq 800 MHz", "freq 1000 MHz", "freq 1000.5 MHz", "freq 880.08 MHz"}, log.Printed("freq", 4))
+        Assert.Equal({"freq 800 MHz", "freq 1000 MHz", "freq 1000.5 MHz", "freq 880.08 MHz", "freq 1024.09 MHz"}, log.Printed("freq", 5))
     End Sub
 
     <Fact>

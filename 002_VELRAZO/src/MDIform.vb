@@ -752,6 +752,8 @@ Public Class MDIform
 
     Private Sub DisconnectToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DisconnectToolStripMenuItem.Click
         If IDName <> "" Then RF.disconnect()
+        GSPisOK = False
+        GRFisOK = False
     End Sub
 
     Private Sub GroupBox6_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox6.Enter

@@ -41,6 +41,7 @@ Public Class PicForm
         a = GSPPara.DataStr    '將字串GSPPara.DataSt傳給字串變數a
         b = a.Split(",")    '將字串變數a切割,回傳被切割後的字串 並放入字串變數b內
 
+        If MP IsNot Nothing Then MP.MyGraphic.Dispose()
         MP = New MyCanvas(DWidth, DHeight, BackColors)  '回傳一個畫布物件MP 並傳入畫布的大小當成參數
         MP.MyGraphic.Clear(BackColors) '清除畫布並傳入背景顏色
         MYpen.Color = PenColor   '設定畫筆顏色
@@ -142,6 +143,7 @@ Public Class PicForm
         MP.MyGraphic.ScaleTransform(0.8, 1)
         ' This replaces the shared pen with a green one. Setting its colour from PenColor at the
         ' start of the next call restores the grid colour.
+        MYpen.Dispose()
         MYpen = New Pen(Color.Green, 1) '定義畫筆(Pen)
         MYpen.DashStyle = Drawing2D.DashStyle.Solid  '設定實線
         For V = 0 To 499  '從0跳到499 每一個跳1
@@ -163,6 +165,7 @@ Public Class PicForm
         ' MP keeps the last rendered bitmap. Printing and saving reuse it, so they show whatever
         ' was drawn last.
         Pic.DrawImage(MP.Mybmp, 0, 0)
+        picnew.Dispose()
 
     End Sub
 
@@ -207,6 +210,7 @@ Public Class PicForm
                 ' PrintPage draws MP.Mybmp, so this call must build the white-background canvas
                 ' before Print runs. The redraw for Pic1 below must wait until Print has returned.
                 DrawRect(Pictempgraphic)
+                Pictempgraphic.Dispose()
                 Pictemp.Visible = True
                 Pic1.SendToBack()
                 PrintDocument1.Print()
@@ -218,6 +222,7 @@ Public Class PicForm
                 PenColor = Color.White
                 mBrush = New SolidBrush(Color.White)
                 DrawRect(Pictempgraphic)
+                Pictempgraphic.Dispose()
             End If
         Catch ex As Exception
             PrintDocument1.PrintController.OnEndPrint(PrintDocument1, New _

@@ -6,8 +6,8 @@ Imports NationalInstruments.VisaNS
 Imports System.Reflection
 
 ''' <summary>
-''' Wraps one VISA serial session; bnisOpen is set only by Connect and gates SendCMD, Disconnect and
-''' GetIDN.
+''' Wraps one VISA serial session; bnisOpen is True while Connect's session is open and gates SendCMD,
+''' Disconnect and GetIDN.
 ''' </summary>
 Public Class RFCOM
     Inherits Control
@@ -63,6 +63,7 @@ Public Class RFCOM
                 Try
                     ' A failed open or cast is caught here and leaves bnisOpen False; GetIDN then
                     ' throws, and the outer Catch turns that into False.
+                    Disconnect()
                     mbSession = CType(ResourceManager.GetLocalManager().Open(strPortName), SerialSession)
                     mbSession.BaudRate = 57600
                     mbSession.Timeout = 1000
@@ -79,6 +80,7 @@ Public Class RFCOM
                 strReturn = GetIDN()
 
             Catch ex As Exception
+                Disconnect()
                 Return False
             End Try
         Loop While Retry
@@ -90,6 +92,7 @@ Public Class RFCOM
         Else
             If bnisOpen Then
                 mbSession.Dispose()
+                bnisOpen = False
             End If
             Return False
         End If
@@ -147,6 +150,7 @@ Public Class RFCOM
         Try
             If bnisOpen Then
                 mbSession.Dispose()
+                bnisOpen = False
             End If
 
         Catch Ex As Exception

@@ -74,6 +74,7 @@ Public Class USGCOMport : Inherits Control
 
                     'Open the instrument on the serial port
 
+                    Disconnect()
                     mbSession = CType(ResourceManager.GetLocalManager.Open(strPortName), SerialSession)
 
                     'Set the baud rate and the read timeout

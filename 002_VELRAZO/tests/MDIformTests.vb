@@ -56,6 +56,11 @@ Public Class MDIformTests
                 r.Form.centerNum.Value = 880
                 Assert.Equal({860D, 880D, 900D, 40D}, {r.Form.startNum.Value, r.Form.centerNum.Value, r.Form.stopNum.Value, r.Form.spanNum.Value})
                 Assert.Equal("860000", GSPPara.StarStr.Trim())
+
+                ' After Disconnect, the next change opens the link again.
+                r.Form.DisconnectToolStripMenuItem.PerformClick()
+                r.Form.centerNum.Value = 890
+                Assert.Equal({870D, 890D, 910D, 40D}, {r.Form.startNum.Value, r.Form.centerNum.Value, r.Form.stopNum.Value, r.Form.spanNum.Value})
             End Sub)
     End Sub
 
@@ -85,6 +90,25 @@ Public Class MDIformTests
                 IDName = "EC"
                 Assert.True(r.Form.AutoConnect())
                 Assert.Equal("/dev/ttyUSB0", COMPortName)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LinkIsClosedAfterDisconnectAndAfterAFailedConnect()
+        ProgramRun.Start(
+            Sub(r)
+                IDName = "AE-366B"
+                RF.PortName = "/dev/ttyUSB1"
+                Assert.True(RF.Connect())
+                RF.Disconnect()
+                Assert.False(RF.IsOpen)
+                ' The EC-800 answers with another name, and the GR-405 does not answer *IDN?.
+                For Each port As String In {"/dev/ttyUSB0", "/dev/ttyUSB2"}
+                    IDName = "AE-366B"
+                    RF.PortName = port
+                    Assert.False(RF.Connect())
+                    Assert.False(RF.IsOpen)
+                Next
             End Sub)
     End Sub
 
