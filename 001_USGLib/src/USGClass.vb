@@ -38,7 +38,7 @@ Public Class USGClass
             End If
 
             comPort.PortName = portName
-            comPort.BaudRate = "115200"
+            comPort.BaudRate = 115200
             comPort.Parity = IO.Ports.Parity.None
             comPort.DataBits = 8
             comPort.StopBits = IO.Ports.StopBits.One
@@ -99,7 +99,7 @@ Public Class USGClass
             End If
 
             comPort.PortName = portName
-            comPort.BaudRate = "115200"
+            comPort.BaudRate = 115200
             comPort.Parity = IO.Ports.Parity.None
             comPort.DataBits = 8
             comPort.StopBits = IO.Ports.StopBits.One
@@ -573,8 +573,6 @@ Public Class USGClass
         Dim FrequenceDivision As Integer = 0
         Dim FrequenceDivisionRemainder As Integer = 0
         Dim FrequenceDivisionBase2 As String = ""
-        Dim tempValue As Integer = 0
-        Dim stringLength As Integer = 0
         Dim subValue As Integer = 0
 
         ' The integer part is N = Fix(f*factorA/25). With f*factorA between 2200 and 4400, N stays
@@ -586,23 +584,21 @@ Public Class USGClass
         ' 20.
         FrequenceDivisionRemainder = (currentFreq * factorA Mod 25) * (factorB / 25)
 
-        tempValue = FrequenceDivision
-        FrequenceDivisionBase2 = Convert.ToString(tempValue, 2)
+        FrequenceDivisionBase2 = Convert.ToString(FrequenceDivision, 2)
 
         '' 000 0000000 000000000000; 23~21 20~14 13~2
         If FrequenceDivisionBase2.Length = 7 Then
             ' A 7-digit N gets two leading zeros so the group stays 8 characters.
-            reg0_1_b26_20 = "00" + Mid(FrequenceDivisionBase2, 1, 6).ToString()
-            reg0_0_b19_8 = Mid(FrequenceDivisionBase2, 7, 1).ToString()
+            reg0_1_b26_20 = "00" + Mid(FrequenceDivisionBase2, 1, 6)
+            reg0_0_b19_8 = Mid(FrequenceDivisionBase2, 7, 1)
         Else
             ' Example: N = 160 is "10100000", which gives "01010000" here and "0" as the first bit
             ' of the next group.
-            reg0_1_b26_20 = "0" + Mid(FrequenceDivisionBase2, 1, 7).ToString()
-            reg0_0_b19_8 = Mid(FrequenceDivisionBase2, 8, 1).ToString()
+            reg0_1_b26_20 = "0" + Mid(FrequenceDivisionBase2, 1, 7)
+            reg0_0_b19_8 = Mid(FrequenceDivisionBase2, 8, 1)
         End If
 
-        tempValue = FrequenceDivisionRemainder
-        FrequenceDivisionBase2 = Convert.ToString(tempValue, 2)
+        FrequenceDivisionBase2 = Convert.ToString(FrequenceDivisionRemainder, 2)
     
 
         If FrequenceDivisionBase2.Length <> 12 Then
@@ -615,11 +611,11 @@ Public Class USGClass
         End If
 
         'cut and dividing to three part to insert register 
-        reg0_0_b19_8 = reg0_0_b19_8 + Mid(FrequenceDivisionBase2, 1, 7).ToString()
+        reg0_0_b19_8 = reg0_0_b19_8 + Mid(FrequenceDivisionBase2, 1, 7)
 
         ' Example: fraction 20 pads to "000000010100". The first seven digits finish the previous
         ' group, and "10100" plus "000" gives "10100000".
-        reg0_0_b1_0 = Mid(FrequenceDivisionBase2, 8, 5).ToString()
+        reg0_0_b1_0 = Mid(FrequenceDivisionBase2, 8, 5)
 
         reg0_0_b1_0 = reg0_0_b1_0 + "000"
      
