@@ -50,9 +50,6 @@ Public Class RFCOM
     ''' </summary>
     ''' <returns>True/False</returns>
     Public Function Connect() As Boolean
-        Dim ErrMsg As String = ""
-        Dim strIdle As String = ""
-        Dim iCount As Integer = 0
         Dim Retry As Boolean = False
         Dim strReturn As String = ""
 
@@ -104,9 +101,6 @@ Public Class RFCOM
     ''' closed afterwards.
     ''' </summary>
     Public Function OpenCOM() As Boolean
-        Dim strIdle As String = ""
-        Dim ErrMsg As String = ""
-        Dim iCount As Integer = 0
         Dim Retry As Boolean = False
 
         Do
@@ -236,15 +230,13 @@ Public Class RFCOM
     ''' </summary>
     Public Function SendQuery(ByVal Command As String, ByRef inString As String, Optional ByVal Buffcount As Int64 = 1024, Optional ByVal EOFChar As Char = vbCr, Optional ByVal TimeOut_S As Integer = 1) As Boolean
         Dim result As Boolean = False
-        Dim strIdle As String
-        Dim Retry As Boolean = False
-        strIdle = ""
+        Dim strRead As String
+        strRead = ""
 
-        Dim RetryTime As Integer = 0
         Try
             mbSession.Write(Command & DefaultSuffix)
-            strIdle = mbSession.ReadString(Buffcount)
-            If Len(strIdle) > 0 Then
+            strRead = mbSession.ReadString(Buffcount)
+            If Len(strRead) > 0 Then
                 Result = True
             Else
                 Result = False
@@ -255,17 +247,15 @@ Public Class RFCOM
             Throw ex
         End Try
 
-        inString = strIdle
+        inString = strRead
         Return result
     End Function
 
     Public Function Send_Query(ByVal Command As String, ByRef inString As String, Optional ByVal Delay_mS As Int64 = 50, Optional ByVal EOFChar As Char = vbCr, Optional ByVal TimeOut_S As Integer = 1) As Boolean
         Dim result As Boolean = False
-        Dim strIdle As String
-        Dim Retry As Boolean = False
-        strIdle = ""
+        Dim strRead As String
+        strRead = ""
 
-        Dim RetryTime As Integer = 0
         Dim iCount As Integer = 0
         Try
             mbSession.Timeout = 3000
@@ -274,12 +264,12 @@ Public Class RFCOM
             Do
                 ' Exactly 501 reads run with LF removed; one timed-out read throws out of the loop
                 ' and the text gathered so far is lost.
-                strIdle &= Replace(mbSession.ReadString, vbLf, "")  '自动过滤回车以方便查询结果
+                strRead &= Replace(mbSession.ReadString, vbLf, "")  '自动过滤回车以方便查询结果
                 iCount = iCount + 1
 
             Loop Until iCount > 500
 
-            If Len(strIdle) > 0 Then
+            If Len(strRead) > 0 Then
                 Result = True
             Else
                 Result = False
@@ -290,7 +280,7 @@ Public Class RFCOM
             Throw ex
         End Try
 
-        inString = strIdle
+        inString = strRead
         Return result
     End Function
 

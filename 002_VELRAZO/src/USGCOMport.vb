@@ -60,11 +60,7 @@ Public Class USGCOMport : Inherits Control
         End Get
     End Property
     Public Function Connect() As Boolean
-        Dim sPort As String = ""
-        Dim strIDN As String = ""
-        Dim trycount As Integer = 0
         Dim failed As Boolean = False
-        Dim sError As String = ""
 
 
         Do
@@ -151,7 +147,7 @@ Public Class USGCOMport : Inherits Control
         End Try
     End Sub
 
-    Public Function SendCMD(ByVal CommandString As String, Optional ByVal Suffix As String = vbCrLf) As Boolean
+    Public Function SendCMD(ByVal CommandString As String, Optional ByVal Suffix As String = DefaultSuffix) As Boolean
         'Writes a command to the serial port
 
         Dim ex As Exception
@@ -197,10 +193,7 @@ Public Class USGCOMport : Inherits Control
 
     Public Function SendQuery(ByVal Command As String, ByRef inString As String, Optional ByVal Buffcount As Long = 1024, Optional ByVal EOFChar As Char = Chr(13), Optional ByVal TimeOut_S As Integer = 1) As Boolean
         'Queries the instrument with the supplied command
-        Dim Buffersize As Integer
         Dim sRecieve As String = ""
-        Buffersize = 0
-        Dim failed As Boolean = False
         Dim bSuccess As Boolean = False
         Try
             ' Always appends CR LF, unlike SendCMD, whose suffix the caller can change.
@@ -230,16 +223,13 @@ Public Class USGCOMport : Inherits Control
 
     Public Function GetIDN() As String
         Dim buf1 As String = ""
-        Dim strTemp As String = ""
         'Gets the identification string from the instrument
         If Not bnisOpen Then
             Throw New Exception("Serialport Closed")
         End If
 
-        strTemp = USGName
-
         ' The Boolean is ignored, so an empty reply comes back as "".
-        Dim ret As Boolean = SendQuery(strTemp, buf1)
+        SendQuery(USGName, buf1)
 
         Return buf1
 
