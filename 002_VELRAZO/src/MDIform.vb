@@ -279,7 +279,6 @@ Public Class MDIform
     End Function
 
     Public Sub ReadGRF()
-        Dim _x As String = ""
     End Sub
 
     Private Sub ManuToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManuToolStripMenuItem.Click
@@ -301,7 +300,7 @@ Public Class MDIform
 
     End Sub
 
-    Private Sub NumericUpDown4_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles centerNum.ValueChanged
+    Private Sub centerNum_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles centerNum.ValueChanged
         If IsSend Then
             If GSPisOK Then
                 SendCenter()
@@ -441,16 +440,16 @@ Public Class MDIform
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim _X As String = ""
+        Dim IdnReply As String = ""
         RF.Send_Query("meas:tra:read? 1", GSPPara.DataStr)
         ' Mid from position 2 drops the first character of the trace reply before the trace form
         ' uses it.
         GSPPara.DataStr = Mid(GSPPara.DataStr, 2)
-        RF.SendQuery("*IDN?", _X)
+        RF.SendQuery("*IDN?", IdnReply)
         RF.SendQuery("con:rbw?", GSPPara.RbwStr, 1)
-        RF.SendQuery("*IDN?", _X)
+        RF.SendQuery("*IDN?", IdnReply)
         RF.SendQuery("con:swt?", GSPPara.SwtStr, 4)
-        RF.SendQuery("*IDN?", _X)
+        RF.SendQuery("*IDN?", IdnReply)
         PicForm.ShowDialog(Me)
     End Sub
 
