@@ -1,5 +1,4 @@
 Imports System.IO
-Imports GGTLib
 Imports System.Security.AccessControl
 
 Public Class PicForm
@@ -25,9 +24,7 @@ Public Class PicForm
     Public Sub DrawRect(ByVal Pic As Graphics)
 
         Dim H As Integer, V As Integer
-        Dim picnew As Graphics
-        picnew = Pic1.CreateGraphics
-        Dim Points5Str As String = ""
+        Dim PointStartStr As String = ""
         Dim PointEndStr As String = ""
         Dim PointCenterStr As String = ""
         Dim PointSpanStr As String = ""
@@ -36,10 +33,8 @@ Public Class PicForm
 
         Dim Trace(499) As Single   ' 宣告一個單精度浮點 整數大小為499的一維陣列
         Dim ptr As Integer
-        Dim a As String
-        Dim b() As String
-        a = GSPPara.DataStr    '將字串GSPPara.DataSt傳給字串變數a
-        b = a.Split(",")    '將字串變數a切割,回傳被切割後的字串 並放入字串變數b內
+        Dim Members() As String
+        Members = GSPPara.DataStr.Split(",")    '將字串GSPPara.DataStr切割,回傳被切割後的字串 並放入字串陣列Members內
 
         If MP IsNot Nothing Then MP.MyGraphic.Dispose()
         MP = New MyCanvas(DWidth, DHeight, BackColors)  '回傳一個畫布物件MP 並傳入畫布的大小當成參數
@@ -76,13 +71,13 @@ Public Class PicForm
         ' 1000 kHz as kHz, so 2400000 gives " 2.4GHz". Str adds a leading space for non-negative
         ' numbers.
         If Val(GSPPara.StarStr) / 1000 > 1000 Then
-            Points5Str = Str(Val(GSPPara.StarStr) / 1000000) & "GHz"
+            PointStartStr = Str(Val(GSPPara.StarStr) / 1000000) & "GHz"
         ElseIf Val(GSPPara.StarStr) / 1000 < 1 Then
-            Points5Str = Str(Val(GSPPara.StarStr)) & "kHz"
+            PointStartStr = Str(Val(GSPPara.StarStr)) & "kHz"
         Else
-            Points5Str = Str(Val(GSPPara.StarStr) / 1000) & "MHz"
+            PointStartStr = Str(Val(GSPPara.StarStr) / 1000) & "MHz"
         End If
-        MP.MyGraphic.DrawString("Start:" & Points5Str, mFont, mBrush, 60, 285)
+        MP.MyGraphic.DrawString("Start:" & PointStartStr, mFont, mBrush, 60, 285)
         '*************************************************************
         '*************************************************************
         If Val(GSPPara.CenStr) / 1000 > 1000 Then
@@ -134,8 +129,8 @@ Public Class PicForm
         ' DataStr must hold at most 501 comma-separated values, the size of TraBuff. When it holds
         ' fewer, the remaining slots keep values from an earlier call, and Val turns non-numeric
         ' fields into 0.
-        For Each memberIndex As String In b    '將設定好不重複的字串DataStr資料一個一個傳給STRING物件指定為Member
-            TraBuff(ptr) = Val(memberIndex)    '將轉換好的STRING 值指定給TraBuff(n)
+        For Each Member As String In Members    '將設定好不重複的字串DataStr資料一個一個傳給STRING物件指定為Member
+            TraBuff(ptr) = Val(Member)    '將轉換好的STRING 值指定給TraBuff(n)
             ptr += 1
         Next
         ' Shrinks x so the 500 trace points fit the 400-pixel-wide frame; point 499 lands at
@@ -165,7 +160,6 @@ Public Class PicForm
         ' MP keeps the last rendered bitmap. Printing and saving reuse it, so they show whatever
         ' was drawn last.
         Pic.DrawImage(MP.Mybmp, 0, 0)
-        picnew.Dispose()
 
     End Sub
 
@@ -247,9 +241,7 @@ Public Class PicForm
         ' the width and height of the image by 1.5.
         RectangleD = New Rectangle(0, 0, DestinationWidth, DestinationHeight)
         Pictemp.Image = MP.Mybmp ' Assign the canvas bitmap to Pictemp.
-        Dim GraphicsD As Graphics
-        GraphicsD = e.Graphics  '將物件GraphicsD設定為 e.Graphics
-        GraphicsD.DrawImage(Pictemp.Image, RectangleD, 0, 0, SourceWidth, _
+        e.Graphics.DrawImage(Pictemp.Image, RectangleD, 0, 0, SourceWidth, _
             SourceHeight, GraphicsUnit.Pixel)
 
     End Sub
